@@ -6,7 +6,7 @@ Public Class SiteTest
         Dim nginx = Process.Start("nginx", $"-c {root}/nginx.conf")
         Try
             Dim page As String = Nothing
-            Using client As New HttpClient With {.Timeout = TimeSpan.FromSeconds(30)}
+            Using client As New HttpClient With {.Timeout = TimeSpan.FromSeconds(5)}
                 For attempt = 1 To 60
                     Try
                         Dim response = client.GetAsync("http://127.0.0.1:8080/Default.aspx").Result
